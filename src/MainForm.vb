@@ -143,6 +143,7 @@ Public Class MainForm
     Private Sub LoadSites(ByVal sites As IEnumerable(Of XElement))
         Dim currentLangGroup As New ListViewGroup
         lvSites.Items.Clear()
+        lvSites.Groups.Clear()
         For Each s As XElement In sites
             ' A new group starts whenever the language differs from the previous site's, so sites
             ' must arrive sorted by language or one language is split into several groups.
