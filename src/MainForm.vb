@@ -202,8 +202,7 @@ Public Class MainForm
             mCode = code
             mDisplayName = "Global"
             Try
-                Dim l As New Globalization.CultureInfo(code)
-                mDisplayName = l.DisplayName
+                mDisplayName = New Globalization.CultureInfo(code).DisplayName
             Catch
             End Try
         End Sub
